@@ -36,4 +36,11 @@ Public Class mainform
         Me.Close()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        Dim f6 As New Form6
+
+        f6.MdiParent = Me
+        f6.Show()
+    End Sub
+
 End Class

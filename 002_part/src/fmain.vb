@@ -1,0 +1,3 @@
+Public Class fmain
+    Inherits System.Windows.Forms.Form
+End Class
