@@ -12,7 +12,7 @@ Public Class Form5
     ''' Closing returns only after Timer has moved more than two seconds past sST.
     ''' </summary>
     Private Sub form5_closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Dim sST As Single
+        Dim sST As Double
         sST = Microsoft.VisualBasic.Timer
         Do While Microsoft.VisualBasic.Timer - sST <= 2
         Loop
