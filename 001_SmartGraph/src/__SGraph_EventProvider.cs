@@ -188,9 +188,9 @@ namespace SmartGraph
                                         // the value. Delegate equality compares the target and the
                                         // method, so one remove detaches only one of several
                                         // identical subscriptions.
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
-                                        // With an empty list the loop body never runs, and
+                                        // With no list or an empty list the loop body never runs, and
                                         // removing an unknown handler leaves everything unchanged.
                                         if(0 < lTotal) do
                                         {
@@ -264,7 +264,7 @@ namespace SmartGraph
                                 Monitor.Enter(this);
                                 try
                                 {
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
                                         if(0 < lTotal) do
                                         {
@@ -332,7 +332,7 @@ namespace SmartGraph
                                 Monitor.Enter(this);
                                 try
                                 {
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
                                         if(0 < lTotal) do
                                         {
@@ -395,7 +395,7 @@ namespace SmartGraph
                                 Monitor.Enter(this);
                                 try
                                 {
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
                                         if(0 < lTotal) do
                                         {
@@ -458,7 +458,7 @@ namespace SmartGraph
                                 Monitor.Enter(this);
                                 try
                                 {
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
                                         if(0 < lTotal) do
                                         {
@@ -522,7 +522,7 @@ namespace SmartGraph
                                 Monitor.Enter(this);
                                 try
                                 {
-                                        int lTotal = m_aEventSinkHelpers.Count, lIndex = 0;
+                                        int lTotal = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count, lIndex = 0;
 
                                         if(0 < lTotal) do
                                         {

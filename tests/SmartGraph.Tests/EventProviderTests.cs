@@ -52,6 +52,7 @@ public class EventProviderTests
     {
         var point = new ConnectionPoint();
         var provider = new __SGraph_EventProvider(point);
+        provider.DblClick -= () => { };
         provider.Click += () => { };
 
         provider.Click -= () => { };
