@@ -50,7 +50,7 @@ Partial Class mainform
         '
         'HelpProvider1
         '
-        Me.HelpProvider1.HelpNamespace = "C:\Program Files\lansadex\otokusyouhizei\消費税どっちがお得！？のヘルプ.chm"
+        Me.HelpProvider1.HelpNamespace = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "消費税どっちがお得！？のヘルプ.chm")
         '
         'mainform
         '
