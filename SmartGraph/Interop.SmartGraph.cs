@@ -23,7 +23,7 @@ namespace SmartGraph {
     /// because calls are bound by these numbers and not by the method names.
     /// </summary>
     [Guid("56ef97f9-65d0-11d1-821d-444553540000")]
-    [TypeLibType(((short)(4304)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport()]
     public interface _SGraph {
 
@@ -130,9 +130,9 @@ namespace SmartGraph {
     /// </summary>
     [Guid("56ef97fa-65d0-11d1-821d-444553540000")]
     [ComSourceInterfaces("SmartGraph.__SGraph\x0\x0")]
-    [TypeLibType(((short)(32)))]
+    [TypeLibType(TypeLibTypeFlags.FControl)]
     [ComImport()]
-    [ClassInterface(((short)(0)))]
+    [ClassInterface(ClassInterfaceType.None)]
     public class SGraphClass : _SGraph, SGraph, __SGraph_Event {
 
         [DispId(1745027072)]
@@ -214,11 +214,11 @@ namespace SmartGraph {
         public virtual extern object ANALYZE();
     }
 
-    // Source interface: SmartGraph.__SGraph (TypeLibType 4240)
+    // Source interface: SmartGraph.__SGraph
 
     [Guid("56ef97fb-65d0-11d1-821d-444553540000")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-    [TypeLibType(((short)(4240)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport()]
     public interface __SGraph {
     

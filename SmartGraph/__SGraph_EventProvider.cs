@@ -114,28 +114,8 @@ namespace SmartGraph
                 private void Init()
                 {
                         UCOMIConnectionPoint lConnectionPoint = null;
-                        // The Guid(byte[]) constructor needs exactly 16 bytes, or it throws.
-                        byte[] lIID = new byte[16];
-                        Guid lGuid;
+                        Guid lGuid = typeof(__SGraph).GUID;
 
-                        // __SGraph
-                        lIID[0] = 251;
-                        lIID[1] = 151;
-                        lIID[2] = 239;
-                        lIID[3] = 86;
-                        lIID[4] = 208;
-                        lIID[5] = 101;
-                        lIID[6] = 209;
-                        lIID[7] = 17;
-                        lIID[8] = 130;
-                        lIID[9] = 29;
-                        lIID[10] = 68;
-                        lIID[11] = 69;
-                        lIID[12] = 83;
-                        lIID[13] = 84;
-                        lIID[14] = 0;
-                        lIID[15] = 0;
-                        lGuid = new Guid(lIID);
                         // The UCOM wrappers turn a failing HRESULT into an exception, so an
                         // unsupported source interface ends the add here before any sink exists.
                         m_ConnectionPointContainer.FindConnectionPoint(ref lGuid, out lConnectionPoint);
