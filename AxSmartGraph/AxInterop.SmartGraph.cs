@@ -55,7 +55,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Appearance", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -76,7 +76,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CtlBackColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -84,7 +84,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CtlBackColor", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -104,7 +104,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BorderColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -112,7 +112,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BorderColor", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -129,7 +129,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CurrentY", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -137,7 +137,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CurrentY", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -158,7 +158,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("FillColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -166,7 +166,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("FillColor", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -186,7 +186,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CtlForeColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -194,7 +194,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CtlForeColor", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -210,7 +210,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("ScaleMode", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -218,7 +218,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("ScaleMode", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -234,7 +234,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MIN_val", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -242,7 +242,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MIN_val", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -258,7 +258,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MAX_val", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -266,7 +266,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MAX_val", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -287,7 +287,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Value", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -295,7 +295,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Value", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -311,7 +311,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Max_places", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -319,7 +319,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Max_places", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -340,7 +340,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("LOW_prs", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -348,7 +348,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("LOW_prs", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -365,7 +365,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MID_prs", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -373,7 +373,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("MID_prs", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -390,7 +390,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("HIGH_prs", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -398,7 +398,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("HIGH_prs", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -414,7 +414,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BP_Level", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -422,7 +422,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BP_Level", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -438,7 +438,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Border1", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -446,7 +446,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Border1", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -462,7 +462,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Border2", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -470,7 +470,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("Border2", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -486,7 +486,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BorderStyle", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -494,7 +494,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("BorderStyle", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -510,7 +510,7 @@ namespace AxSmartGraph
         {
             get
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CurrentX", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
@@ -518,7 +518,7 @@ namespace AxSmartGraph
             }
             set
             {
-                if ((this.ocx == null))
+                if (this.ocx == null)
                 {
                     throw new AxHost.InvalidActiveXStateException("CurrentX", AxHost.ActiveXInvokeKind.PropertySet);
                 }
@@ -570,7 +570,7 @@ namespace AxSmartGraph
         /// </summary>
         public virtual object ANALYZE()
         {
-            if ((this.ocx == null))
+            if (this.ocx == null)
             {
                 throw new AxHost.InvalidActiveXStateException("ANALYZE", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
@@ -584,7 +584,7 @@ namespace AxSmartGraph
         /// </summary>
         public virtual object RESET()
         {
-            if ((this.ocx == null))
+            if (this.ocx == null)
             {
                 throw new AxHost.InvalidActiveXStateException("RESET", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
@@ -637,7 +637,7 @@ namespace AxSmartGraph
         {
             try
             {
-                this.ocx = ((_SGraph)(this.GetOcx()));
+                this.ocx = (_SGraph)this.GetOcx();
             }
             catch (Exception)
             {
@@ -652,7 +652,7 @@ namespace AxSmartGraph
         /// </summary>
         internal void RaiseOnDblClick(object sender, EventArgs e)
         {
-            if ((this.DblClick != null))
+            if (this.DblClick != null)
             {
                 this.DblClick(sender, e);
             }
@@ -660,7 +660,7 @@ namespace AxSmartGraph
 
         internal void RaiseOnClickEvent(object sender, EventArgs e)
         {
-            if ((this.ClickEvent != null))
+            if (this.ClickEvent != null)
             {
                 this.ClickEvent(sender, e);
             }
@@ -668,7 +668,7 @@ namespace AxSmartGraph
 
         internal void RaiseOnWriteProperties(object sender, __SGraph_WritePropertiesEvent e)
         {
-            if ((this.WriteProperties != null))
+            if (this.WriteProperties != null)
             {
                 this.WriteProperties(sender, e);
             }
@@ -676,7 +676,7 @@ namespace AxSmartGraph
 
         internal void RaiseOnResizeEvent(object sender, EventArgs e)
         {
-            if ((this.ResizeEvent != null))
+            if (this.ResizeEvent != null)
             {
                 this.ResizeEvent(sender, e);
             }
@@ -684,7 +684,7 @@ namespace AxSmartGraph
 
         internal void RaiseOnReadProperties(object sender, __SGraph_ReadPropertiesEvent e)
         {
-            if ((this.ReadProperties != null))
+            if (this.ReadProperties != null)
             {
                 this.ReadProperties(sender, e);
             }
@@ -692,7 +692,7 @@ namespace AxSmartGraph
 
         internal void RaiseOnInitProperties(object sender, EventArgs e)
         {
-            if ((this.InitProperties != null))
+            if (this.InitProperties != null)
             {
                 this.InitProperties(sender, e);
             }
@@ -745,16 +745,14 @@ namespace AxSmartGraph
         #region DblClick
         public virtual void DblClick()
         {
-            EventArgs e = new EventArgs();
-            this.parent.RaiseOnDblClick(this.parent, e);
+            this.parent.RaiseOnDblClick(this.parent, new EventArgs());
         }
         #endregion DblClick
 
         #region Click
         public virtual void Click()
         {
-            EventArgs e = new EventArgs();
-            this.parent.RaiseOnClickEvent(this.parent, e);
+            this.parent.RaiseOnClickEvent(this.parent, new EventArgs());
         }
         #endregion Click
 
@@ -775,8 +773,7 @@ namespace AxSmartGraph
         #region Resize
         public virtual void Resize()
         {
-            EventArgs e = new EventArgs();
-            this.parent.RaiseOnResizeEvent(this.parent, e);
+            this.parent.RaiseOnResizeEvent(this.parent, new EventArgs());
         }
         #endregion Resize
 
@@ -796,8 +793,7 @@ namespace AxSmartGraph
         #region InitProperties
         public virtual void InitProperties()
         {
-            EventArgs e = new EventArgs();
-            this.parent.RaiseOnInitProperties(this.parent, e);
+            this.parent.RaiseOnInitProperties(this.parent, new EventArgs());
         }
         #endregion InitProperties
         #endregion methods
