@@ -12,7 +12,6 @@ Public Class mainform
         Dim fm As New fmain
         Dim f2 As New Form2
         Dim f3 As New Form3
-        Dim f5 As New mainform
         Dim f7 As New Form7
 
         ' Each child gets this form as MdiParent before Show so it opens inside this window; only
@@ -28,8 +27,6 @@ Public Class mainform
         f3.Hide()
         f7.Hide()
         fm.Show()
-
-        f5 = Me
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
