@@ -9,33 +9,22 @@ Public Class Form6
     End Sub
 
     Private Sub Command1_Click()
-        Dim row, col, nextRow, nextCol As Integer
-
         MSChart1.chartType = MSChart20Lib.VtChChartType.VtChChartType3dArea
 
         With MSChart1.DataGrid
             .SetSize(2, 2, 6, 6)
             .RandomDataFill()
 
-            row = 2
-            col = 1
-            .ColumnLabel(col, row) = "Product 1"
+            .ColumnLabel(1, 2) = "Product 1"
+            .ColumnLabel(4, 2) = "Product 2"
 
-            col = 4
-            .ColumnLabel(col, row) = "Product 2"
-
-            nextRow = 1
-            .RowLabel(nextRow, row) = "1994"
-
-            nextRow = 4
-            .RowLabel(nextRow, row) = "1995"
+            .RowLabel(1, 2) = "1994"
+            .RowLabel(4, 2) = "1995"
 
         End With
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim row, col, nextRow, nextCol As Integer
-
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         With MSChart1.DataGrid
             ' Two row-label levels, six column-label levels, and a six-by-six data grid that
             ' RandomDataFill then fills.
@@ -43,32 +32,16 @@ Public Class Form6
             .RandomDataFill()
 
             ' Labels go on level 6, the last of the six column-label levels set above.
-            row = 6
-            col = 1
-            .ColumnLabel(col, row) = "Product 1"
-
-            col = 2
-            .ColumnLabel(col, row) = "Product 2"
-
-            col = 3
-            .ColumnLabel(col, row) = "Product 3"
-
-            col = 4
-            .ColumnLabel(col, row) = "Product 4"
-
-            col = 5
-            .ColumnLabel(col, row) = "Product 5"
-
-            col = 6
-            .ColumnLabel(col, row) = "Product 6"
+            .ColumnLabel(1, 6) = "Product 1"
+            .ColumnLabel(2, 6) = "Product 2"
+            .ColumnLabel(3, 6) = "Product 3"
+            .ColumnLabel(4, 6) = "Product 4"
+            .ColumnLabel(5, 6) = "Product 5"
+            .ColumnLabel(6, 6) = "Product 6"
 
             ' Level 2 is the last row-label level; only data rows 1 and 4 get a label.
-            row = 2
-            nextRow = 1
-            .RowLabel(nextRow, row) = "1994"
-
-            nextRow = 4
-            .RowLabel(nextRow, row) = "1995"
+            .RowLabel(1, 2) = "1994"
+            .RowLabel(4, 2) = "1995"
 
         End With
     End Sub
